@@ -28,7 +28,7 @@ Public Class OBJjQIconButton
     ''' This is a palette colour name, not a colour value. It drives the button gradient and, in
     ''' Init, the text contrast.
     ''' </summary>
-    Private m_Color As String = "GlobalColor2"
+    Public m_Color As String = "GlobalColor2"
     Public m_textFont As CLogFont = New CLogFont("Arial", -11, 400)
 
     ''' <summary>
@@ -48,6 +48,7 @@ Public Class OBJjQIconButton
     Public Enum IconType
         IMAGE
         ICON
+        NONE
     End Enum
     ''' <summary>
     ''' m_iconSize is saved as this number and written into the Font Awesome class, so 3 gives
@@ -73,6 +74,7 @@ Public Class OBJjQIconButton
         NORMAL
         BIG
         VERY_BIG
+        CUSTOM = VERY_SMALL
     End Enum
 
     ''' <summary>
@@ -946,8 +948,8 @@ Public Class OBJjQIconButton
 
 
 #Region "computeSize"
-    Private m_jQueryDrawParameter As CjQueryDrawParameter = New CjQueryDrawParameter
-    Private m_disabled As Boolean = False
+    Public m_jQueryDrawParameter As CjQueryDrawParameter = New CjQueryDrawParameter
+    Public m_disabled As Boolean = False
     Public m_bitmap As Bitmap = Nothing
     ''' <summary>
     ''' If m_bitmap is instanciated (in live change)
