@@ -33,13 +33,15 @@ Public Class OBJjQIconButton
 
     ''' <summary>
     ''' TextPosition is saved by member name and read back with Enum.Parse, so renaming a member
-    ''' makes older projects fail to load.
+    ''' makes older projects fail to load. Its members follow the tab's text-position list,
+    ''' whose index is stored here.
     ''' </summary>
     Public Enum TextPosition
-        INSIDE_TOP
+        NO_TEXT
         INSIDE_BOTTOM
-        OUTSIDE_TOP
+        INSIDE_TOP
         OUTSIDE_BOTTOM
+        OUTSIDE_TOP
     End Enum
     ''' <summary>
     ''' Saved by member name. Load first maps the strings "True" to IMAGE and "False" to ICON, then
@@ -56,7 +58,7 @@ Public Class OBJjQIconButton
     ''' the file format and the exported markup.
     ''' </summary>
     Public Enum IconSize
-        VERY_SMALL
+        VERY_SMALL = 1
         SMALL
         NORMAL
         BIG
@@ -610,7 +612,7 @@ Public Class OBJjQIconButton
         Dim rgbaGradientFromRollover As String = "rgba(" & baseColorRolloverPlus10.R & ", " & baseColorRolloverPlus10.G & ", " & baseColorRolloverPlus10.B & ", " & RGB_ARollover.ToString("N3", Globalization.CultureInfo.InvariantCulture) & ")"
         Dim rgbaGradientToRollover As String = "rgba(" & baseColorRolloverMoins10.R & ", " & baseColorRolloverMoins10.G & ", " & baseColorRolloverMoins10.B & ", " & RGB_ARollover.ToString("N3", Globalization.CultureInfo.InvariantCulture) & ")"
 
-        bGRollover = "background-color: " & rgbaBackgroundRollover & "background-image: -ms-linear-gradient(top, " & rgbaGradientFromRollover & " 0%, " & rgbaGradientToRollover & " 100%);" _
+        bGRollover = "background-color: " & rgbaBackgroundRollover & "; background-image: -ms-linear-gradient(top, " & rgbaGradientFromRollover & " 0%, " & rgbaGradientToRollover & " 100%);" _
             & "background-image: -moz-linear-gradient(top, " & rgbaGradientFromRollover & " 0%, " & rgbaGradientToRollover & " 100%);" _
             & "background-image: -o-linear-gradient(top, " & rgbaGradientFromRollover & " 0%, " & rgbaGradientToRollover & " 100%);" _
             & "background-image: -webkit-gradient(linear, left top, left bottom, color-stop(0, " & rgbaGradientFromRollover & "), color-stop(1, " & rgbaGradientToRollover & "));" _
@@ -685,7 +687,7 @@ Public Class OBJjQIconButton
         If (m_iconType = IconType.IMAGE) Then
             strExport = strExport & "#" & ObjectName & " .ui-btn-inner > .ui-btn-text > div {font-size: 0px;}"
             ' Images are capped to a square from iconImgWidths, for example m_iconSize 3 allows at
-            ' most 64 by 64 px. Font-size 0 on the wrapper removes the inline text gap under the
+            ' most 48 by 48 px. Font-size 0 on the wrapper removes the inline text gap under the
             ' img.
             strExport = strExport & "#" & ObjectName & " .ui-btn-inner > .ui-btn-text > div > img {max-width: " & iconImgWidths(m_iconSize) & "px; max-height: " & iconImgWidths(m_iconSize) & "px;}"
         End If
@@ -855,6 +857,7 @@ Public Class OBJjQIconButton
         m_jQueryDrawParameter.m_data_iconshadow = fromObj.m_jQueryDrawParameter.m_data_iconshadow
         m_jQueryDrawParameter.m_data_shadow = fromObj.m_jQueryDrawParameter.m_data_shadow
         m_jQueryDrawParameter.m_data_roundedcorners = fromObj.m_jQueryDrawParameter.m_data_roundedcorners
+        m_jQueryDrawParameter.m_border_radius = fromObj.m_jQueryDrawParameter.m_border_radius
         m_disabled = fromObj.m_disabled
         m_Color = fromObj.m_Color
         m_textFont = fromObj.m_textFont
@@ -1022,7 +1025,7 @@ Public Class OBJjQIconButton
     Public m_iconType As IconType = IconType.ICON
     Public m_iconImgSrc As String = ""
     ''' <summary>
-    ''' 3 is IconSize.BIG and 4 is ButtonSize.BIG, the same pair setButtonSize(BIG) would set.
+    ''' 3 is IconSize.NORMAL and 4 is ButtonSize.BIG, the same pair setButtonSize(BIG) would set.
     ''' </summary>
     Public m_iconSize As Integer = 3 'default 3x
     Public m_buttonSize As Integer = 4

@@ -78,13 +78,13 @@ Public Class jQIconButtonPropertyClass
         End Set
     End Property
 
-    <GlobalizedCategoryAttribute("CAT_DIMENSIONS")> _
+    <GlobalizedCategoryAttribute("CAT_DIMENSIONS"), System.ComponentModel.TypeConverter(GetType(ButtonSizeChoice))> _
         Public Property ButtonSize() As String
 
         Get
-            ' The stored enum value is used directly as an index here, so enum values must match
-            ' the order of the names filled in Init.
-            Return m_ResButtonSize(m_jQButton.m_buttonSize)
+            ' The names run CUSTOM, AUTO, VERY_SMALL, SMALL.. and the enum VERY_SMALL (= CUSTOM),
+            ' AUTO, SMALL..: from SMALL on, a size's name stands one place after its value.
+            Return m_ResButtonSize(If(m_jQButton.m_buttonSize >= OBJjQIconButton.ButtonSize.SMALL, m_jQButton.m_buttonSize + 1, m_jQButton.m_buttonSize))
         End Get
 
         Set(ByVal Value As String)
