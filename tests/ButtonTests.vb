@@ -64,7 +64,7 @@ Public Class ButtonTests
         Assert.Equal({"OnClick: Click", "OnMouseOver: Mouse over"}, actions.Items.Cast(Of String)())
         Dim position As New TabPosition
         button.SetTabPosition(position)
-        Assert.Equal("w 0, h 0, margins 10 10 10 10, floating", position.Text)
+        Assert.Equal("w 140, h 140, margins 10 10 10 10, floating", position.Text)
         Assert.Same(options, button.GetTabLink(options))
     End Sub
 
@@ -115,8 +115,9 @@ Public Class ButtonTests
 
     <Fact> Public Sub AutoSizingTakesTheDefaultSize()
         Dim button = NewButton()
+        button.m_buttonSize = OBJjQIconButton.ButtonSize.SMALL
         button.SetIsAutoSizing()
-        Assert.Equal({140, 140}, {button.m_objectwrp.w, button.m_objectwrp.h})
+        Assert.Equal({60, 60}, {button.m_objectwrp.w, button.m_objectwrp.h})
         Assert.Equal(1, KernelOf(button).FloatingPlacements)
     End Sub
 End Class

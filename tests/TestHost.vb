@@ -23,6 +23,7 @@ Friend Module TestHost
         wrapper.EventsDescription = New String() {"Click", "Mouse over"}
         Dim button As New OBJjQIconButton
         button.Init(wrapper)
+        wrapper.GetDefaultWH(wrapper.w, wrapper.h)
         Return button
     End Function
 
