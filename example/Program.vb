@@ -49,12 +49,13 @@ Public Module Program
         form.Controls.Add(whole)
         form.Controls.Add(commands)
 
-        ' Shows what the last ReGenerate built whenever an edit has changed it.
+        ' Shows what the last ReGenerate built whenever an edit has changed it, and the grid anew.
         Dim refresh As New Timer With {.Interval = 300, .Enabled = True}
         AddHandler refresh.Tick, Sub()
                                      Dim built As String = m_button.LastHTML & vbCrLf & vbCrLf & m_button.LastCSS
                                      If built <> m_shown Then
                                          m_shown = built
+                                         grid.Refresh()
                                          Show("Last drawn (" & m_kernel.CurrentPage & ")", built)
                                      End If
                                  End Sub
