@@ -158,15 +158,14 @@ Namespace KernelManageObject
         End Function
 
         ''' <summary>
-        ''' Sets each property of the rule to its value, or drops it where the value is Nothing;
-        ''' a selector, when given, replaces the rule's own.
+        ''' Sets each property of the rule to its value, or drops it where the value is Nothing.
+        ''' The last argument, Nothing from every caller, is not used by this stand-in.
         ''' </summary>
-        Public Function updateStrCSSObj(ByVal strCSSObj As String, ByVal parameters As Dictionary(Of String, String), ByVal selector As String) As String
+        Public Function updateStrCSSObj(ByVal strCSSObj As String, ByVal parameters As Dictionary(Of String, String), ByVal unused As Object) As String
             For Each p As KeyValuePair(Of String, String) In parameters
                 strCSSObj = Regex.Replace(strCSSObj, "(?<=[{;])\s*" & Regex.Escape(p.Key) & "\s*:[^;}]*;?", "")
                 If p.Value IsNot Nothing Then strCSSObj = strCSSObj.Replace("}", p.Key & ":" & p.Value & ";}")
             Next
-            If selector IsNot Nothing Then strCSSObj = selector & strCSSObj.Substring(strCSSObj.IndexOf("{"))
             Return strCSSObj
         End Function
     End Class
