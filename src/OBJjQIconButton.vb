@@ -602,8 +602,8 @@ Public Class OBJjQIconButton
         Dim baseColorRolloverMoins10 As Color = HSL.ToRGB(baseColorRollover.GetHue() / 360, baseColorRollover.GetSaturation(), LRolloverMoins10 / 100)
 
 
-        colorGradientFrom = Color.FromArgb(RGB_ARollover * 255, baseColorPlus10.R, baseColorPlus10.G, baseColorPlus10.B) 'alpha already in the rbg color parameter
-        colorGradientTo = Color.FromArgb(RGB_ARollover * 255, baseColorMoins10.R, baseColorMoins10.G, baseColorMoins10.B)
+        colorGradientFrom = Color.FromArgb(RGB_ARollover * 255, baseColorRolloverPlus10.R, baseColorRolloverPlus10.G, baseColorRolloverPlus10.B) 'alpha already in the rbg color parameter
+        colorGradientTo = Color.FromArgb(RGB_ARollover * 255, baseColorRolloverMoins10.R, baseColorRolloverMoins10.G, baseColorRolloverMoins10.B)
 
         computedColorFromBackground = String.Format("#{0:X2}{1:X2}{2:X2}{3:X2}", colorGradientFrom.A, colorGradientFrom.R, colorGradientFrom.G, colorGradientFrom.B)
         computedColorFromBackgroundPlus10 = String.Format("#{0:X2}{1:X2}{2:X2}{3:X2}", colorGradientTo.A, colorGradientTo.R, colorGradientTo.G, colorGradientTo.B)

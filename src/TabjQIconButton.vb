@@ -76,8 +76,8 @@ Public Class TabjQIconButton
     End Sub
 
     ''' <summary>
-    ''' RedrawPage only regenerates, without notifying the kernel. It is used for the shadow and
-    ''' mini flags.
+    ''' RedrawPage only regenerates, without notifying the kernel. It is used for the shadow,
+    ''' mini and disabled flags.
     ''' </summary>
     Private Sub RedrawPage()
         m_jQButton.ReGenerate()
@@ -535,7 +535,7 @@ Public Class TabjQIconButton
         IconSelectionComboBox.Items.Add(New IconSelection("fa-gittip", "184"))
         IconSelectionComboBox.Items.Add(New IconSelection("fa-sun-o", "185"))
         IconSelectionComboBox.Items.Add(New IconSelection("fa-moon-o", "186"))
-        IconSelectionComboBox.Items.Add(New IconSelection("fa-archivefor", "187"))
+        IconSelectionComboBox.Items.Add(New IconSelection("fa-archive", "187"))
         IconSelectionComboBox.Items.Add(New IconSelection("fa-bug", "188"))
         IconSelectionComboBox.Items.Add(New IconSelection("fa-vk", "189"))
         IconSelectionComboBox.Items.Add(New IconSelection("fa-weibo", "18a"))
@@ -772,6 +772,7 @@ Public Class TabjQIconButton
 
         m_kernel.PushUndoModifyObject(m_objwrp, False)
         m_jQButton.m_disabled = CheckDisabled.Checked
+        RedrawPage()
     End Sub
 
 
@@ -822,6 +823,7 @@ Public Class TabjQIconButton
         objlogfont = m_jQButton.m_textFont
         Dim fntchoose As New LMWebCreatorKernelRes11.FormChooseFont(m_kernel)
 
+        m_kernel.PushUndoModifyObject(m_objwrp, False)
         fntchoose.ChooseFontStr(objlogfont.fontcolorStr)
 
         m_jQButton.m_textFont = objlogfont
@@ -846,6 +848,7 @@ Public Class TabjQIconButton
         If e.Index <> -1 Then
             e.Graphics.DrawString(IconSelectionComboBox.Items.Item(e.Index).ToString, f, Brushes.Black, e.Bounds.X, e.Bounds.Y + 2)
         End If
+        f.Dispose()
     End Sub
 
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles IconSelectionComboBox.SelectedIndexChanged

@@ -116,7 +116,7 @@ Public Class jQIconButtonPropertyClass
             End If
         End Set
     End Property
-    Dim m_ResButtonSize(7) As String
+    Dim m_ResButtonSize(6) As String
 
     Public Class ButtonSizeChoice
         Inherits System.ComponentModel.StringConverter
@@ -142,7 +142,7 @@ Public Class jQIconButtonPropertyClass
                 optionObj = context.Instance
             End If
             If LMWebCreatorCommon.Context.CoreCtx.IsMobile Then
-                Return New StandardValuesCollection(New String(7) {optionObj.m_ResButtonSize(0), optionObj.m_ResButtonSize(1), optionObj.m_ResButtonSize(2), optionObj.m_ResButtonSize(3), optionObj.m_ResButtonSize(4), optionObj.m_ResButtonSize(5), optionObj.m_ResButtonSize(6), Nothing})
+                Return New StandardValuesCollection(New String(6) {optionObj.m_ResButtonSize(0), optionObj.m_ResButtonSize(1), optionObj.m_ResButtonSize(2), optionObj.m_ResButtonSize(3), optionObj.m_ResButtonSize(4), optionObj.m_ResButtonSize(5), optionObj.m_ResButtonSize(6)})
             Else
                 Return New StandardValuesCollection(optionObj.m_ResButtonSize)
             End If
