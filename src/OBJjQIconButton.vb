@@ -132,13 +132,13 @@ Public Class OBJjQIconButton
 
 
         REM get the color from the color palette    	global
-        Dim H2 As Double
-        Dim RGB_R2 As Integer, RGB_G2 As Integer, RGB_B2 As Integer, RGB_A2 As Integer
+        Dim RGB_A2 As Double
+        Dim RGB_R2 As Integer, RGB_G2 As Integer, RGB_B2 As Integer, L2 As Integer
 
         ' Only R, G and B of the palette colour are used here. If the palette call throws, the
         ' exception is swallowed and m_textFont.col keeps its previous value.
         Try
-            m_kernel.FindColorInPalette(m_Color, H2, RGB_R2, RGB_G2, RGB_B2, RGB_A2, -1)
+            m_kernel.FindColorInPalette(m_Color, RGB_A2, RGB_R2, RGB_G2, RGB_B2, L2, -1)
             ' And binds tighter than Or, so the text turns black when at least two of R, G and B
             ' exceed 127, and white otherwise. For example (200, 200, 40) gives black text and
             ' (200, 40, 40) gives white.
@@ -513,19 +513,19 @@ Public Class OBJjQIconButton
     Protected Overrides Function BuildCSSString(Optional fullWidthVal As String = "") As String
         Dim strExport As String = ""
 
-        Dim linethem11 As String = ".ui-btn-up-" & ObjectName & " .ui-btn-inner, .ui-btn-down-" & ObjectName & " .ui-btn-inner, .ui-btn-hover-" & ObjectName & " .ui-btn-inner, #" & ObjectName & ".ui-btn-active .ui-btn-inner"
+        Dim themeLine As String = ".ui-btn-up-" & ObjectName & " .ui-btn-inner, .ui-btn-down-" & ObjectName & " .ui-btn-inner, .ui-btn-hover-" & ObjectName & " .ui-btn-inner, #" & ObjectName & ".ui-btn-active .ui-btn-inner"
         Dim textLine As String = "#" & ObjectName & "_Container .ui-btn-text.icon-button-text"
 
-        Dim bGReg11 As String = ""
+        Dim bGRegular As String = ""
         Dim bGRollover As String = ""
-        Dim fontReg11 As String = ""
+        Dim fontRegular As String = ""
         Dim fontWeight As String = ""
         Dim fontName As String = ""
         Dim fontSize As String = ""
 
         Dim paddingVal As String = ""
 
-        Dim myBGColor As Color
+        Dim textColor As Color
 
         Dim RGB_A As Double
         Dim RGB_R As Integer, RGB_G As Integer, RGB_B As Integer
@@ -548,18 +548,18 @@ Public Class OBJjQIconButton
         Dim baseColorPlus10 As Color = HSL.ToRGB(baseColor.GetHue() / 360, baseColor.GetSaturation(), Lplus10 / 100)
         Dim baseColorMoins10 As Color = HSL.ToRGB(baseColor.GetHue() / 360, baseColor.GetSaturation(), LMoins10 / 100)
 
-        Dim computedColorFromBackground As String
-        Dim computedColorFromBackgroundPlus10 As String
+        Dim filterColorFrom As String
+        Dim filterColorTo As String
 
         Dim colorGradientFrom As Color = Color.FromArgb(RGB_A * 255, baseColorPlus10.R, baseColorPlus10.G, baseColorPlus10.B)
         Dim colorGradientTo As Color = Color.FromArgb(RGB_A * 255, baseColorMoins10.R, baseColorMoins10.G, baseColorMoins10.B)
 
         ' The legacy IE gradient filter takes #AARRGGBB with alpha first. For example alpha 1.0
         ' with (255, 230, 200) gives #FFFFE6C8.
-        computedColorFromBackground = String.Format("#{0:X2}{1:X2}{2:X2}{3:X2}", colorGradientFrom.A, colorGradientFrom.R, colorGradientFrom.G, colorGradientFrom.B)
-        computedColorFromBackgroundPlus10 = String.Format("#{0:X2}{1:X2}{2:X2}{3:X2}", colorGradientTo.A, colorGradientTo.R, colorGradientTo.G, colorGradientTo.B)
+        filterColorFrom = String.Format("#{0:X2}{1:X2}{2:X2}{3:X2}", colorGradientFrom.A, colorGradientFrom.R, colorGradientFrom.G, colorGradientFrom.B)
+        filterColorTo = String.Format("#{0:X2}{1:X2}{2:X2}{3:X2}", colorGradientTo.A, colorGradientTo.R, colorGradientTo.G, colorGradientTo.B)
 
-        myBGColor = m_textFont.col
+        textColor = m_textFont.col
 
         ' InvariantCulture keeps a dot as the decimal separator whatever the machine locale, so
         ' 0.5 is written as 0.500.
@@ -568,10 +568,10 @@ Public Class OBJjQIconButton
         Dim rgbaGradientTo As String = "rgba(" & baseColorMoins10.R & ", " & baseColorMoins10.G & ", " & baseColorMoins10.B & ", " & RGB_A.ToString("N3", Globalization.CultureInfo.InvariantCulture) & ")"
 
 
-        bGReg11 = "background-color: " & rgbaBackground & "; " _
+        bGRegular = "background-color: " & rgbaBackground & "; " _
         & "background-image: none; " _
-        & "filter:progid:DXImageTransform.Microsoft.gradient(startColorstr='" & computedColorFromBackground & "',endColorstr='" & computedColorFromBackgroundPlus10 & "', GradientType=0); " _
-        & "-ms-filter:progid:DXImageTransform.Microsoft.gradient(startColorstr='" & computedColorFromBackground & "',endColorstr='" & computedColorFromBackgroundPlus10 & "', GradientType=0);"
+        & "filter:progid:DXImageTransform.Microsoft.gradient(startColorstr='" & filterColorFrom & "',endColorstr='" & filterColorTo & "', GradientType=0); " _
+        & "-ms-filter:progid:DXImageTransform.Microsoft.gradient(startColorstr='" & filterColorFrom & "',endColorstr='" & filterColorTo & "', GradientType=0);"
 
         Dim mainColor As String = "background-image: -ms-linear-gradient(top, " & rgbaGradientFrom & " 0%, " & rgbaGradientTo & " 100%);" _
             & "background-image: -moz-linear-gradient(top, " & rgbaGradientFrom & " 0%, " & rgbaGradientTo & " 100%);" _
@@ -605,8 +605,8 @@ Public Class OBJjQIconButton
         colorGradientFrom = Color.FromArgb(RGB_ARollover * 255, baseColorRolloverPlus10.R, baseColorRolloverPlus10.G, baseColorRolloverPlus10.B) 'alpha already in the rbg color parameter
         colorGradientTo = Color.FromArgb(RGB_ARollover * 255, baseColorRolloverMoins10.R, baseColorRolloverMoins10.G, baseColorRolloverMoins10.B)
 
-        computedColorFromBackground = String.Format("#{0:X2}{1:X2}{2:X2}{3:X2}", colorGradientFrom.A, colorGradientFrom.R, colorGradientFrom.G, colorGradientFrom.B)
-        computedColorFromBackgroundPlus10 = String.Format("#{0:X2}{1:X2}{2:X2}{3:X2}", colorGradientTo.A, colorGradientTo.R, colorGradientTo.G, colorGradientTo.B)
+        filterColorFrom = String.Format("#{0:X2}{1:X2}{2:X2}{3:X2}", colorGradientFrom.A, colorGradientFrom.R, colorGradientFrom.G, colorGradientFrom.B)
+        filterColorTo = String.Format("#{0:X2}{1:X2}{2:X2}{3:X2}", colorGradientTo.A, colorGradientTo.R, colorGradientTo.G, colorGradientTo.B)
 
         Dim rgbaBackgroundRollover As String = "rgba(" & RGB_RRollover & ", " & RGB_GRollover & ", " & RGB_BRollover & ", " & RGB_ARollover.ToString("N3", Globalization.CultureInfo.InvariantCulture) & ")"
         Dim rgbaGradientFromRollover As String = "rgba(" & baseColorRolloverPlus10.R & ", " & baseColorRolloverPlus10.G & ", " & baseColorRolloverPlus10.B & ", " & RGB_ARollover.ToString("N3", Globalization.CultureInfo.InvariantCulture) & ")"
@@ -619,10 +619,10 @@ Public Class OBJjQIconButton
             & "background-image: -webkit-linear-gradient(top, " & rgbaGradientFromRollover & " 0%, " & rgbaGradientToRollover & " 100%);" _
             & "background-image: linear-gradient(to bottom, " & rgbaGradientFromRollover & " 0%, " & rgbaGradientToRollover & " 100%);" _
             & "background-image: none; " _
-            & "filter:progid:DXImageTransform.Microsoft.gradient(startColorstr=" & computedColorFromBackground & ",endColorstr=" & computedColorFromBackgroundPlus10 & ", GradientType=0); " _
-            & "-ms-filter:progid:DXImageTransform.Microsoft.gradient(startColorstr=" & computedColorFromBackground & ",endColorstr=" & computedColorFromBackgroundPlus10 & ", GradientType=0);"
+            & "filter:progid:DXImageTransform.Microsoft.gradient(startColorstr=" & filterColorFrom & ",endColorstr=" & filterColorTo & ", GradientType=0); " _
+            & "-ms-filter:progid:DXImageTransform.Microsoft.gradient(startColorstr=" & filterColorFrom & ",endColorstr=" & filterColorTo & ", GradientType=0);"
 
-        fontReg11 = "color: rgb(" & myBGColor.R & ", " & myBGColor.G & ", " & myBGColor.B & "); text-shadow: 0 0px;"
+        fontRegular = "color: rgb(" & textColor.R & ", " & textColor.G & ", " & textColor.B & "); text-shadow: 0 0px;"
         fontWeight = "font-weight: " & m_textFont.lfWeight & ";"
         fontName = "font-family: """ & m_textFont.lfFaceName.Replace("~", " ") & """;"
         fontSize = "font-size: " & m_textFont.CreateFont().Size & "px !important;"
@@ -638,9 +638,9 @@ Public Class OBJjQIconButton
             paddingVal = "width: " & m_objectwrp.w - 2 * objSpace & "px; overflow: hidden; margin: auto;"
         End If
 
-        strExport = linethem11 & "{" & bGReg11 & vbCrLf _
+        strExport = themeLine & "{" & bGRegular & vbCrLf _
             & mainColor & "}" & vbCrLf _
-            & textLine & "{" & fontReg11 & vbCrLf _
+            & textLine & "{" & fontRegular & vbCrLf _
             & fontWeight & vbCrLf _
             & fontName & vbCrLf _
             & fontSize & vbCrLf _
@@ -648,7 +648,7 @@ Public Class OBJjQIconButton
             & " text-align: center;} .ui-btn-down-" & ObjectName & "{" & bGRollover & "}"
         ' Later declarations win, so the rollover background overrides the regular one on a
         ' pressed button.
-        strExport = strExport & ".ui-btn-down-" & ObjectName & " .ui-btn-inner{" & bGReg11 & vbCrLf _
+        strExport = strExport & ".ui-btn-down-" & ObjectName & " .ui-btn-inner{" & bGRegular & vbCrLf _
             & bGRollover & "}"
 
         strExport = strExport & "#" & ObjectName & " .ui-btn-inner{padding: " & objSpace & "px; }"
@@ -799,22 +799,22 @@ Public Class OBJjQIconButton
     ''' <param name="tab">The base tab</param>
     ''' 
     Public Overrides Sub ShowTabElement(ByVal tab As TabPage)
-        Dim tabRecursif As TabjQIconButton
+        Dim tabElem As TabjQIconButton
 
         REM Check if there is not already a registrated tab for this object
         If (m_tabelems.ContainsKey(m_objectwrp.dllname) = False) Then
-            tabRecursif = New TabjQIconButton(Me, m_objectwrp)
-            tabRecursif.BackColor = Color.FromKnownColor(System.Drawing.KnownColor.Control)
-            tabRecursif.ForeColor = Color.FromKnownColor(System.Drawing.KnownColor.WindowText)
-            tabRecursif.Init()
-            m_tabelems.Add(m_objectwrp.dllname, tabRecursif)
+            tabElem = New TabjQIconButton(Me, m_objectwrp)
+            tabElem.BackColor = Color.FromKnownColor(System.Drawing.KnownColor.Control)
+            tabElem.ForeColor = Color.FromKnownColor(System.Drawing.KnownColor.WindowText)
+            tabElem.Init()
+            m_tabelems.Add(m_objectwrp.dllname, tabElem)
         Else
             REM existing control returned
-            tabRecursif = CType(m_tabelems.Item(m_objectwrp.dllname), TabjQIconButton)
-            tabRecursif.Reset(Me, m_objectwrp)
+            tabElem = CType(m_tabelems.Item(m_objectwrp.dllname), TabjQIconButton)
+            tabElem.Reset(Me, m_objectwrp)
         End If
         REM add UserControl tab in tabpage container (PAGE 2), 20/09/2006
-        tab.Controls.Add(tabRecursif)
+        tab.Controls.Add(tabElem)
     End Sub
 
     ''' <summary>
@@ -964,16 +964,16 @@ Public Class OBJjQIconButton
         If (m_bitmap Is Nothing) Then Exit Sub
         If (m_buttonSize = ButtonSize.AUTO) Then
             'MAJ par rapport à la largeur de l'icone si le bouton est auto
-            Dim offscreen = 4
+            Dim extraWidth = 4
             If (m_objectwrp.IsFullWidth <> 0) Then
-                offscreen = 0
+                extraWidth = 0
             End If
             ' Returning when the size already matches skips a needless re-layout. Otherwise AUTO
             ' takes the bitmap size plus 4 px of width unless full width, so 120 by 90 becomes 124
             ' by 90.
-            If (m_bitmap.Width + offscreen = m_objectwrp.w And m_bitmap.Height = m_objectwrp.h) Then Exit Sub
+            If (m_bitmap.Width + extraWidth = m_objectwrp.w And m_bitmap.Height = m_objectwrp.h) Then Exit Sub
             m_objectwrp.h = m_bitmap.Height
-            m_objectwrp.w = m_bitmap.Width + offscreen
+            m_objectwrp.w = m_bitmap.Width + extraWidth
         ElseIf (m_buttonSize <> ButtonSize.VERY_SMALL) Then
             'umap bloc normal
             If (m_objectwrp.h = m_bitmap.Height) Then Exit Sub
@@ -1045,9 +1045,9 @@ Public Class OBJjQIconButton
             End If
 
             fi = New FileInfo(m_iconImgSrc)
-            Dim talter As String = fi.Extension.ToLower()
+            Dim extension As String = fi.Extension.ToLower()
 
-            If (talter = ".gif" Or talter = ".jpg" Or talter = ".jpeg" Or talter = ".png") Then
+            If (extension = ".gif" Or extension = ".jpg" Or extension = ".jpeg" Or extension = ".png") Then
 
                 ' An image already under the website path is used as it is.
                 If (m_iconImgSrc.IndexOf(m_kernel.WebPath) >= 0) Then
