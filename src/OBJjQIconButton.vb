@@ -223,7 +223,7 @@ Public Class OBJjQIconButton
         If (m_objectwrp.IsFullWidth = 0) Then
             dataCode = dataCode + "data-inline=""true"" "
         End If
-        If (Not (m_jQueryDrawParameter.m_data_mini = False)) Then
+        If (m_jQueryDrawParameter.m_data_mini) Then
             dataCode = dataCode + "data-mini=""true"" "
         End If
         If (Not m_jQueryDrawParameter.m_data_shadow) Then
@@ -287,11 +287,9 @@ Public Class OBJjQIconButton
         End If
         finalText = finalText + "</a>"
 
-        Dim ComplClass As String = ""
-
         ' ExportCSSObject retargets the positioning rule to the _Container id, and BuildCSSString
         ' sizes both spans. Keep these suffixes in step with those selectors.
-        Dim strFrameStart As String = "<span id='" & ObjectName & "_Container' class=' element-container " & ComplClass & "'> <span id='" & ObjectName & "_Container_table'>"
+        Dim strFrameStart As String = "<span id='" & ObjectName & "_Container' class=' element-container '> <span id='" & ObjectName & "_Container_table'>"
         Dim strFrameEnd As String = "</span></span>"
 
         ' The OUTSIDE positions put the text next to the anchor inside the container spans. The
@@ -339,7 +337,7 @@ Public Class OBJjQIconButton
             ' Save writes a constant first token, then five flags as 0 or 1, then the radius and a
             ' trailing space, for example "0 1 1 0 1 0 9 ". The first token is ignored, and each
             ' flag converts from "0" or "1" to Boolean.
-            Dim allChecks As String() = S.Split(CChar(" "))
+            Dim allChecks As String() = S.Split(" "c)
             Dim tmpOldVal As Boolean = allChecks(0) 'split needed for legacy project  (otherwise conversion error)
             m_jQueryDrawParameter.m_data_mini = allChecks(1)
             m_jQueryDrawParameter.m_data_iconshadow = allChecks(2)
@@ -994,8 +992,6 @@ Public Class OBJjQIconButton
     ''' </summary>
     ''' 
     Public Sub SetIsAutoSizing()
-        Dim ObjectName As String = m_objectwrp.objectname
-
         Try
             Dim newW, newH As Integer
             m_objectwrp.GetDefaultWH(newW, newH)

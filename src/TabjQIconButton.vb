@@ -819,8 +819,7 @@ Public Class TabjQIconButton
     End Sub
 
     Private Sub ButPrjH1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButPrjH1.Click
-        Dim objlogfont As New CLogFont("", 0, 0)
-        objlogfont = m_jQButton.m_textFont
+        Dim objlogfont As CLogFont = m_jQButton.m_textFont
         Dim fntchoose As New LMWebCreatorKernelRes11.FormChooseFont(m_kernel)
 
         m_kernel.PushUndoModifyObject(m_objwrp, False)
