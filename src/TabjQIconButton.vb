@@ -785,7 +785,7 @@ Public Class TabjQIconButton
         RedrawObject()
     End Sub
 
-    Private Sub CjQueryIconPos_IconPositionChanged(ByVal value As System.String) Handles UCjQueryIconPos.IconPositionChanged
+    Private Sub UCjQueryIconPos_IconPositionChanged(ByVal value As System.String) Handles UCjQueryIconPos.IconPositionChanged
         If Not m_blnInitDone Then Exit Sub
 
         m_kernel.PushUndoModifyObject(m_objwrp, False)
@@ -836,7 +836,7 @@ Public Class TabjQIconButton
         m_jQButton.ReGenerate()
     End Sub
 
-    Private Sub ComboBox1_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles IconSelectionComboBox.DrawItem
+    Private Sub IconSelectionComboBox_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles IconSelectionComboBox.DrawItem
         e.DrawBackground()
         ' Items are drawn from their ToString text in the FontAwesome family at 16 points. If that
         ' family is not installed, a default family is substituted and the text shows in that font
@@ -850,7 +850,7 @@ Public Class TabjQIconButton
         f.Dispose()
     End Sub
 
-    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles IconSelectionComboBox.SelectedIndexChanged
+    Private Sub IconSelectionComboBox_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles IconSelectionComboBox.SelectedIndexChanged
         If Not m_blnInitDone Then Exit Sub
 
         m_kernel.PushUndoModifyObject(m_objwrp, False)
@@ -890,20 +890,20 @@ Public Class TabjQIconButton
     End Sub
 
     Private Sub butFNSelUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butFNSelUp.Click
-        Dim strfoldername As String
-        strfoldername = OpenFile.GetImageFile(Me, txtFilename.Text, True)
+        Dim strfilename As String
+        strfilename = OpenFile.GetImageFile(Me, txtFilename.Text, True)
         ' An empty result means the dialog was cancelled. The function returns before the undo
         ' push, so no entry is recorded.
-        If strfoldername = "" Then Exit Sub
+        If strfilename = "" Then Exit Sub
 
         ' Choosing the file that is already set also returns before the undo push, so no entry and
         ' no redraw are produced.
-        If strfoldername = txtFilename.Text Then Exit Sub
+        If strfilename = txtFilename.Text Then Exit Sub
 
         ' The undo entry is pushed before m_iconImgSrc changes, so undo restores the previous
         ' file.
         m_kernel.PushUndoModifyObject(m_objwrp, False)
-        txtFilename.Text = strfoldername
+        txtFilename.Text = strfilename
 
         m_jQButton.m_iconImgSrc = txtFilename.Text
 
